@@ -27,10 +27,11 @@ Public Class Form1
 
     Dim fLevel As Integer
     ''' <summary>
-    ''' fRoot(0) holds the drive such as "C:" with no trailing backslash, and fRoot(1) to
+    ''' fRoot(0) holds the drive such as "C:" with no trailing separator, and fRoot(1) to
     ''' fRoot(fLevel) hold the folder names below it. The array has 101 slots.
     ''' </summary>
     Dim fRoot(100) As String
+    Dim dirSep As String = System.IO.Path.DirectorySeparatorChar
     Dim searchD As String
     Dim fileType As String
     Dim tree As String
@@ -64,17 +65,17 @@ Public Class Form1
 
                     FT = fRoot(0)
                     For i = 1 To fLevel
-                        FT = FT & "\" & fRoot(i)
+                        FT = FT & dirSep & fRoot(i)
                     Next
                     lbFF.Items.Clear()
                     ' At every level below the drive root, index 0 of lbFF is this "up" entry, and
                     ' lbFF_SelectedIndexChanged relies on that.
                     lbFF.Items.Add("↑1つ上のディレクトリへ")
                     For Each F In System.IO.Directory.GetFiles(FT, fileType)
-                        lbFF.Items.Add(F.Replace(FT & "\", ""))
+                        lbFF.Items.Add(F.Replace(FT & dirSep, ""))
                     Next
                     For Each F In System.IO.Directory.GetDirectories(FT)
-                        lbFF.Items.Add("+ " & F.Replace(FT & "\", ""))
+                        lbFF.Items.Add("+ " & F.Replace(FT & dirSep, ""))
                     Next
                 Else
                     imageGet(FD)
@@ -85,24 +86,24 @@ Public Class Form1
                 FT = fRoot(0)
                 If fLevel > 0 Then
                     For i = 1 To fLevel
-                        FT = FT & "\" & fRoot(i)
+                        FT = FT & dirSep & fRoot(i)
                     Next
                     lbFF.Items.Add("↑1つ上のディレクトリへ")
                 Else
                     ' At the drive root the path is "C:\", so the prefix to strip already ends in
-                    ' a backslash and no "up" entry is added.
-                    FT = FT & "\"
+                    ' the separator and no "up" entry is added.
+                    FT = FT & dirSep
                 End If
                 For Each F In System.IO.Directory.GetFiles(FT, fileType)
                     If fLevel > 0 Then
-                        lbFF.Items.Add(F.Replace(FT & "\", ""))
+                        lbFF.Items.Add(F.Replace(FT & dirSep, ""))
                     Else
                         lbFF.Items.Add(F.Replace(FT, ""))
                     End If
                 Next
                 For Each F In System.IO.Directory.GetDirectories(FT)
                     If fLevel > 0 Then
-                        lbFF.Items.Add("+ " & F.Replace(FT & "\", ""))
+                        lbFF.Items.Add("+ " & F.Replace(FT & dirSep, ""))
                     Else
                         lbFF.Items.Add("+ " & F.Replace(FT, ""))
                     End If
@@ -112,7 +113,7 @@ Public Class Form1
             tree = fRoot(0)
             If fLevel > 0 Then
                 For i = 1 To fLevel
-                    tree = tree & "\" & fRoot(i)
+                    tree = tree & dirSep & fRoot(i)
                 Next
             End If
             sbInfo(tree)
@@ -132,15 +133,15 @@ Public Class Form1
         FD = fRoot(fLevel)
         FT = fRoot(0)
         For i = 1 To fLevel
-            FT = FT & "\" & fRoot(i)
+            FT = FT & dirSep & fRoot(i)
         Next
         lbFF.Items.Clear()
         lbFF.Items.Add("↑1つ上のディレクトリへ")
         For Each F In System.IO.Directory.GetFiles(FT, fileType)
-            lbFF.Items.Add(F.Replace(FT & "\", ""))
+            lbFF.Items.Add(F.Replace(FT & dirSep, ""))
         Next
         For Each F In System.IO.Directory.GetDirectories(FT)
-            lbFF.Items.Add("+ " & F.Replace(FT & "\", ""))
+            lbFF.Items.Add("+ " & F.Replace(FT & dirSep, ""))
         Next
     End Sub
 
@@ -155,10 +156,10 @@ Public Class Form1
         Dim i As Integer
         ' Only fRoot(1) to fRoot(fLevel - 1) are used, because ffGet already raised fLevel for the
         ' selected file.
-        fName = fRoot(0) & "\"
+        fName = fRoot(0) & dirSep
         If fLevel > 1 Then
             For i = 1 To fLevel - 1
-                fName = fName & fRoot(i) & "\"
+                fName = fName & fRoot(i) & dirSep
             Next
         End If
         fName = fName & fName2
@@ -196,7 +197,7 @@ Public Class Form1
         cDirec = System.IO.Directory.GetCurrentDirectory
 
         ' "C:\a\b" splits into "C:", "a" and "b", which gives fLevel 2.
-        fSplit = Split(cDirec, "\")
+        fSplit = Split(cDirec, dirSep)
         lbCount = fSplit.Length
 
         If lbCount > 0 Then
@@ -208,7 +209,7 @@ Public Class Form1
 
         lbCount = lbDrive.Items.Count
         For i = 0 To lbCount - 1
-            ' Drive items have no backslash, so they match fRoot(0) from the split.
+            ' Drive items have no separator, so they match fRoot(0) from the split.
             If fRoot(0) = lbDrive.Items(i) Then lbDrive.SetSelected(i, True)
         Next
 
@@ -221,7 +222,7 @@ Public Class Form1
         lbDrive.Items.Clear()
 
         For Each i In dList
-            lbDrive.Items.Add(i.Replace("\", ""))
+            lbDrive.Items.Add(i.Replace(dirSep, ""))
         Next
     End Sub
 
@@ -253,13 +254,13 @@ Public Class Form1
                 rootPath = lbDrive.SelectedItem
                 fRoot(fLevel) = rootPath
 
-                sbInfo(fRoot(0) & "\")
+                sbInfo(fRoot(0) & dirSep)
                 lbFF.Items.Clear()
-                For Each F As String In System.IO.Directory.GetFiles(rootPath & "\", fileType)
-                    lbFF.Items.Add(F.Replace(fRoot(fLevel) & "\", ""))
+                For Each F As String In System.IO.Directory.GetFiles(rootPath & dirSep, fileType)
+                    lbFF.Items.Add(F.Replace(fRoot(fLevel) & dirSep, ""))
                 Next
-                For Each F As String In System.IO.Directory.GetDirectories(rootPath & "\")
-                    lbFF.Items.Add("+ " & F.Replace(fRoot(fLevel) & "\", ""))
+                For Each F As String In System.IO.Directory.GetDirectories(rootPath & dirSep)
+                    lbFF.Items.Add("+ " & F.Replace(fRoot(fLevel) & dirSep, ""))
                 Next
             Catch
                 MessageBox.Show("有効なメディアが存在しません。", "確認", MessageBoxButtons.OK)
@@ -302,6 +303,7 @@ Public Class Form1
         If fileTypeBk <> fileType Then
             eraceData()
         End If
-        ffGet2()
+        ' Setting the type in InitializeComponent comes here before Form1_Load has found a folder.
+        If Not IsNothing(fRoot(0)) Then ffGet2()
     End Sub
 End Class
