@@ -83,7 +83,6 @@ Partial Class Form1
         Me.sb1.Dock = System.Windows.Forms.DockStyle.Top
         Me.sb1.Location = New System.Drawing.Point(0, 0)
         Me.sb1.Name = "sb1"
-        Me.sb1.ShowPanels = True
         Me.sb1.Size = New System.Drawing.Size(417, 26)
         Me.sb1.SizingGrip = False
         Me.sb1.TabIndex = 15

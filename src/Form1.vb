@@ -119,8 +119,8 @@ Public Class Form1
             sbInfo(tree)
         Catch
             MessageBox.Show("アクセスできません。", "エラー", MessageBoxButtons.OK)
-            ' Reselecting the last good drive reloads that drive's root listing.
-            lbDrive.SetSelected(driveIndex, True)
+            ' Reloads the last good drive's root listing, as choosing that drive does.
+            lbDrive_SelectedIndexChanged(lbDrive, EventArgs.Empty)
         End Try
     End Sub
 
@@ -136,11 +136,12 @@ Public Class Form1
             FT = FT & dirSep & fRoot(i)
         Next
         lbFF.Items.Clear()
-        lbFF.Items.Add("↑1つ上のディレクトリへ")
-        For Each F In System.IO.Directory.GetFiles(FT, fileType)
+        ' At the drive root, FT is the drive with no separator, and lbFF has no "up" entry.
+        If fLevel > 0 Then lbFF.Items.Add("↑1つ上のディレクトリへ")
+        For Each F In System.IO.Directory.GetFiles(FT & dirSep, fileType)
             lbFF.Items.Add(F.Replace(FT & dirSep, ""))
         Next
-        For Each F In System.IO.Directory.GetDirectories(FT)
+        For Each F In System.IO.Directory.GetDirectories(FT & dirSep)
             lbFF.Items.Add("+ " & F.Replace(FT & dirSep, ""))
         Next
     End Sub

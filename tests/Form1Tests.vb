@@ -39,6 +39,34 @@ Public Class Form1Tests
         Return form.lbFF.Items.Cast(Of String)().ToArray()
     End Function
 
+    ' The status bar's text as shown: while it shows panels, its own text is not drawn.
+    Private Function Status() As String
+        Return If(form.sb1.ShowPanels, "", form.sb1.Text.Replace("【現在表示中のディレクトリ】 ", ""))
+    End Function
+
+    ' Runs act and closes the message box that it shows; gives that box's text, or Nothing.
+    Private Function Message(ByVal act As Action) As String
+        Dim text As String = Nothing
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick,
+                Sub()
+                    Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                    If box Is Nothing Then Return
+                    text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                    box.Close()
+                End Sub
+            closer.Start()
+            act()
+        End Using
+        Return text
+    End Function
+
+    ' A folder that the test made stands for a drive, so that its root listing is known.
+    Private Sub ChoosePicsAsDrive()
+        form.lbDrive.Items.Add(pics)
+        form.lbDrive.SelectedIndex = form.lbDrive.Items.Count - 1
+    End Sub
+
     <Fact>
     Public Sub StartListsTheStartFolderAndSelectsItsDrive()
         Assert.True(form.Visible)
@@ -51,5 +79,55 @@ Public Class Form1Tests
     Public Sub EndClosesTheForm()
         form.btnEnd.PerformClick()
         Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingADriveListsItsRootOrFallsBackToTheStartFolder()
+        ChoosePicsAsDrive()
+        Assert.Equal({"a.jpg", "+ sub"}, Listed())
+        Assert.Equal(pics & Path.DirectorySeparatorChar, Status())
+
+        form.lbDrive.Items.Add(Path.Combine(top, "none"))
+        Assert.Equal("有効なメディアが存在しません。", Message(Sub() form.lbDrive.SelectedIndex = form.lbDrive.Items.Count - 1))
+        Assert.Equal({Up, "a.jpg", "+ sub"}, Listed())
+        Assert.Equal(pics, Status())
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAFolderListsItAndUpGoesBackToTheDriveRoot()
+        form.lbFF.SelectedItem = "+ sub"
+        Assert.Equal({Up, "b.jpg"}, Listed())
+        Assert.Equal(Path.Combine(pics, "sub"), Status())
+        form.lbFF.SelectedIndex = 0
+        Assert.Equal({Up, "a.jpg", "+ sub"}, Listed())
+        Assert.Equal(pics, Status())
+
+        ChoosePicsAsDrive()
+        form.lbFF.SelectedItem = "+ sub"
+        form.lbFF.SelectedIndex = 0
+        Assert.Equal({"a.jpg", "+ sub"}, Listed())
+        Assert.Equal(pics, Status())
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingATypeRelistsTheFolderAndClearsThePicture()
+        form.lbFF.SelectedItem = "a.jpg"
+        form.cmbFtype.SelectedItem = "PNG"
+        Assert.Equal({Up, "c.png", "+ sub"}, Listed())
+        Assert.Null(form.pb1.Image)
+        Assert.Equal("", form.tbImageW.Text)
+
+        ChoosePicsAsDrive()
+        form.cmbFtype.SelectedItem = "JPG"
+        Assert.Equal({"a.jpg", "+ sub"}, Listed())
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableFolderReloadsTheDriveRoot()
+        ChoosePicsAsDrive()
+        Directory.Delete(Path.Combine(pics, "sub"), True)
+        Assert.Equal("アクセスできません。", Message(Sub() form.lbFF.SelectedItem = "+ sub"))
+        Assert.Equal({"a.jpg"}, Listed())
+        Assert.Equal(pics & Path.DirectorySeparatorChar, Status())
     End Sub
 End Class
