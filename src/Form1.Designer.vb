@@ -166,7 +166,6 @@ Partial Class Form1
         '
         'pb1
         '
-        Me.pb1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pb1.Location = New System.Drawing.Point(0, 0)
         Me.pb1.Name = "pb1"
         Me.pb1.Size = New System.Drawing.Size(415, 332)
@@ -210,7 +209,7 @@ Partial Class Form1
         '
         Me.Panel1.AutoScroll = True
         Me.Panel1.Controls.Add(Me.pb1)
-        Me.Panel1.Location = New System.Drawing.Point(156, 52)
+        Me.Panel1.Location = New System.Drawing.Point(352, 52)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(416, 602)
         Me.Panel1.TabIndex = 4
@@ -238,7 +237,7 @@ Partial Class Form1
         'Form1
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(578, 709)
+        Me.ClientSize = New System.Drawing.Size(774, 709)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.btnClip)
         Me.Controls.Add(Me.btnEnd)

@@ -166,7 +166,8 @@ Public Class Form1
         fName = fName & fName2
 
         Try
-            pb1.Image = Image.FromFile(fName)
+            ' A 32-bit copy: libgdiplus paints no 24-bit picture in a box of its own size.
+            pb1.Image = New Bitmap(Image.FromFile(fName))
         Catch
             MessageBox.Show("ファイル読み込みに失敗しました。", "エラー", MessageBoxButtons.OK)
         End Try

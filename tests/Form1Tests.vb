@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Drives the real Form1, shown under Xvfb and started in a folder pics/ that each test makes:
-''' a.jpg (40 x 30), c.png and sub/ with b.jpg.
+''' a.jpg (40 x 30, red), c.png and sub/ with b.jpg.
 ''' </summary>
 Public Class Form1Tests
     Implements IDisposable
@@ -30,7 +30,8 @@ Public Class Form1Tests
     End Sub
 
     Private Sub Picture(ByVal name As String, ByVal width As Integer, ByVal height As Integer)
-        Using b As New Bitmap(width, height)
+        Using b As New Bitmap(width, height), g As Graphics = Graphics.FromImage(b)
+            g.Clear(Color.Red)
             b.Save(Path.Combine(pics, name), If(name.EndsWith(".png"), Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg))
         End Using
     End Sub
@@ -60,6 +61,12 @@ Public Class Form1Tests
         End Using
         Return text
     End Function
+
+    ' Lists the folder again, as choosing another type and then JPG does.
+    Private Sub Relist()
+        form.cmbFtype.SelectedItem = "PNG"
+        form.cmbFtype.SelectedItem = "JPG"
+    End Sub
 
     ' A folder that the test made stands for a drive, so that its root listing is known.
     Private Sub ChoosePicsAsDrive()
@@ -129,5 +136,41 @@ Public Class Form1Tests
         Assert.Equal("アクセスできません。", Message(Sub() form.lbFF.SelectedItem = "+ sub"))
         Assert.Equal({"a.jpg"}, Listed())
         Assert.Equal(pics & Path.DirectorySeparatorChar, Status())
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingAPictureShowsItBesideTheListWithItsOwnSize()
+        form.lbFF.SelectedItem = "a.jpg"
+        For i = 1 To 10
+            Threading.Thread.Sleep(50)
+            Application.DoEvents()
+        Next
+        Assert.Equal("40", form.tbImageW.Text)
+        Assert.Equal("30", form.tbImageH.Text)
+        Assert.True(form.Panel1.Left >= form.lbFF.Right AndAlso form.Panel1.Right <= form.ClientSize.Width)
+        Using screen As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(screen)
+            g.CopyFromScreen(form.pb1.PointToScreen(New Point(20, 15)), Point.Empty, screen.Size)
+            Assert.True(screen.GetPixel(0, 0).R > 200 AndAlso screen.GetPixel(0, 0).G < 50)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatIsNoPictureGivesAMessageAndTheListStaysUsable()
+        File.WriteAllText(Path.Combine(pics, "bad.jpg"), "no picture")
+        Relist()
+        Assert.Equal("ファイル読み込みに失敗しました。", Message(Sub() form.lbFF.SelectedItem = "bad.jpg"))
+        form.lbFF.SelectedItem = "a.jpg"
+        Assert.Equal("40", form.tbImageW.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CopyTakesAShownPictureOfAtMost5000PixelsASide()
+        Assert.Equal("コピーすべき画像がありません。", Message(Sub() form.btnClip.PerformClick()))
+        form.lbFF.SelectedItem = "a.jpg"
+        Assert.Null(Message(Sub() form.btnClip.PerformClick()))
+        Picture("wide.jpg", 6000, 20)
+        Relist()
+        form.lbFF.SelectedItem = "wide.jpg"
+        Assert.Equal("クリップボードにコピーできるサイズはタテヨコ各5000ピクセルまでです。", Message(Sub() form.btnClip.PerformClick()))
     End Sub
 End Class
