@@ -61,7 +61,7 @@ Public Class Form1
                 ' imageGet lowers it again for a file.
                 fLevel += 1
                 If Strings.Left(FD, 2) = "+ " Then
-                    fRoot(fLevel) = FD.Replace("+ ", "")
+                    fRoot(fLevel) = Mid(FD, 3)
 
                     FT = fRoot(0)
                     For i = 1 To fLevel
@@ -168,13 +168,13 @@ Public Class Form1
         Try
             ' A 32-bit copy: libgdiplus paints no 24-bit picture in a box of its own size.
             pb1.Image = New Bitmap(Image.FromFile(fName))
+            ' pb1 uses AutoSize, so its size is taken as the image size.
+            tbImageW.Text = pb1.Size.Width
+            tbImageH.Text = pb1.Size.Height
         Catch
             MessageBox.Show("ファイル読み込みに失敗しました。", "エラー", MessageBoxButtons.OK)
         End Try
         fLevel -= 1
-        ' pb1 uses AutoSize, so its size is taken as the image size.
-        tbImageW.Text = pb1.Size.Width
-        tbImageH.Text = pb1.Size.Height
     End Sub
 
     Private Sub btnClip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClip.Click
@@ -198,8 +198,8 @@ Public Class Form1
         Dim lbCount As Integer
         cDirec = System.IO.Directory.GetCurrentDirectory
 
-        ' "C:\a\b" splits into "C:", "a" and "b", which gives fLevel 2.
-        fSplit = Split(cDirec, dirSep)
+        ' "C:\a\b" splits into "C:", "a" and "b", which gives fLevel 2; a root such as "C:\" gives fLevel 0.
+        fSplit = Split(cDirec.TrimEnd(dirSep), dirSep)
         lbCount = fSplit.Length
 
         If lbCount > 0 Then
@@ -211,7 +211,7 @@ Public Class Form1
 
         lbCount = lbDrive.Items.Count
         For i = 0 To lbCount - 1
-            ' Drive items have no separator, so they match fRoot(0) from the split.
+            ' Drive items have no trailing separator, so they match fRoot(0) from the split.
             If fRoot(0) = lbDrive.Items(i) Then lbDrive.SetSelected(i, True)
         Next
 
@@ -224,7 +224,7 @@ Public Class Form1
         lbDrive.Items.Clear()
 
         For Each i In dList
-            lbDrive.Items.Add(i.Replace(dirSep, ""))
+            lbDrive.Items.Add(i.TrimEnd(dirSep))
         Next
     End Sub
 

@@ -80,6 +80,14 @@ Public Class Form1Tests
         Assert.Equal({Up, "a.jpg", "+ sub"}, Listed())
         Assert.Equal(pics.Split(Path.DirectorySeparatorChar)(0), form.lbDrive.SelectedItem)
         Assert.Equal(New Size(128, 183), form.pb2.Image.Size)
+
+        Directory.SetCurrentDirectory(Path.GetPathRoot(pics))
+        Using atRoot As New Form1
+            atRoot.Show()
+            Dim items = atRoot.lbFF.Items.Cast(Of String)()
+            Assert.DoesNotContain(Up, items)
+            Assert.Contains("+ " & pics.Split(Path.DirectorySeparatorChar)(1), items)
+        End Using
     End Sub
 
     <Fact>
@@ -114,6 +122,11 @@ Public Class Form1Tests
         form.lbFF.SelectedIndex = 0
         Assert.Equal({"a.jpg", "+ sub"}, Listed())
         Assert.Equal(pics, Status())
+
+        Directory.CreateDirectory(Path.Combine(pics, "p + q"))
+        Relist()
+        Assert.Null(Message(Sub() form.lbFF.SelectedItem = "+ p + q"))
+        Assert.Equal(Path.Combine(pics, "p + q"), Status())
     End Sub
 
     <Fact>
@@ -159,6 +172,7 @@ Public Class Form1Tests
         File.WriteAllText(Path.Combine(pics, "bad.jpg"), "no picture")
         Relist()
         Assert.Equal("ファイル読み込みに失敗しました。", Message(Sub() form.lbFF.SelectedItem = "bad.jpg"))
+        Assert.Equal("", form.tbImageW.Text)
         form.lbFF.SelectedItem = "a.jpg"
         Assert.Equal("40", form.tbImageW.Text)
     End Sub
