@@ -35,7 +35,7 @@ Public Class Form1
     Dim searchD As String
     Dim fileType As String
     Dim tree As String
-    Dim driveIndex As String
+    Dim driveIndex As Integer
     ''' <summary>
     ''' While this is False, drive selections made by code are ignored by
     ''' lbDrive_SelectedIndexChanged.
@@ -126,11 +126,9 @@ Public Class Form1
 
     Private Sub ffGet2()
         Dim i As Integer
-        Dim FD As String
         Dim FT As String
         Dim F As String
 
-        FD = fRoot(fLevel)
         FT = fRoot(0)
         For i = 1 To fLevel
             FT = FT & dirSep & fRoot(i)
@@ -269,7 +267,7 @@ Public Class Form1
                 init()
             End Try
         End If
-        If CDbl(driveIndex) > -1 Then
+        If driveIndex > -1 Then
             driveIndex = lbDrive.SelectedIndex
         End If
     End Sub
@@ -291,7 +289,7 @@ Public Class Form1
     End Sub
 
     Private Sub cmbFtype_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFtype.SelectedIndexChanged
-        Dim Index As String = cmbFtype.SelectedIndex
+        Dim Index As Integer = cmbFtype.SelectedIndex
         Dim fileTypeBk As String = fileType
 
         ' Any other index, such as -1, keeps the previous fileType.
