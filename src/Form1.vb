@@ -217,12 +217,12 @@ Public Class Form1
     End Sub
 
     Private Sub driveGet()
-        Dim i As String
+        Dim drive As String
         Dim dList() As String = System.IO.Directory.GetLogicalDrives
         lbDrive.Items.Clear()
 
-        For Each i In dList
-            lbDrive.Items.Add(i.TrimEnd(dirSep))
+        For Each drive In dList
+            lbDrive.Items.Add(drive.TrimEnd(dirSep))
         Next
     End Sub
 
