@@ -35,7 +35,6 @@ Public Class Form1
     Dim searchD As String
     Dim fileType As String
     Dim tree As String
-    Dim driveIndex As Integer
     ''' <summary>
     ''' While this is False, drive selections made by code are ignored by
     ''' lbDrive_SelectedIndexChanged.
@@ -237,7 +236,6 @@ Public Class Form1
         currentF()
         ffGet2()
         drvChgEnb = True
-        driveIndex = lbDrive.SelectedIndex
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -266,9 +264,6 @@ Public Class Form1
                 MessageBox.Show("有効なメディアが存在しません。", "確認", MessageBoxButtons.OK)
                 init()
             End Try
-        End If
-        If driveIndex > -1 Then
-            driveIndex = lbDrive.SelectedIndex
         End If
     End Sub
 
